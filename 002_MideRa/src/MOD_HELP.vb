@@ -1,0 +1,3 @@
+Module MOD_HELP
+    Public hReturnStr As String
+End Module

@@ -1,0 +1,50 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class DownloadList
+    Inherits System.Windows.Forms.Form
+
+    'Form은 Dispose를 재정의하여 구성 요소 목록을 정리합니다.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows Form 디자이너에 필요합니다.
+    Private components As System.ComponentModel.IContainer
+
+    '참고: 다음 프로시저는 Windows Form 디자이너에 필요합니다.
+    '수정하려면 Windows Form 디자이너를 사용하십시오.  
+    '코드 편집기를 사용하여 수정하지 마십시오.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.prgDownload = New System.Windows.Forms.ProgressBar()
+        Me.SuspendLayout()
+        '
+        'prgDownload
+        '
+        Me.prgDownload.Location = New System.Drawing.Point(12, 12)
+        Me.prgDownload.Name = "prgDownload"
+        Me.prgDownload.Size = New System.Drawing.Size(570, 23)
+        Me.prgDownload.TabIndex = 0
+        '
+        'DownloadList
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(594, 104)
+        Me.Controls.Add(Me.prgDownload)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "DownloadList"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Program version checking..        "
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents prgDownload As System.Windows.Forms.ProgressBar
+End Class
