@@ -87,8 +87,9 @@ L0:
 L0:
     End Function
     Private Function IsUnderFolder(ByVal tBase As String, ByVal tPath As String) As Boolean
-        Dim tRoot As String = System.IO.Path.GetFullPath(tBase & "\").TrimEnd("\"c) & "\"
-        Dim tFull As String = System.IO.Path.GetFullPath(tPath).TrimEnd("\"c) & "\"
+        Dim tSep As Char = System.IO.Path.DirectorySeparatorChar
+        Dim tRoot As String = System.IO.Path.GetFullPath(tBase.Replace("\"c, tSep)).TrimEnd(tSep) & tSep
+        Dim tFull As String = System.IO.Path.GetFullPath(tPath.Replace("\"c, tSep)).TrimEnd(tSep) & tSep
         Return tFull.StartsWith(tRoot, StringComparison.OrdinalIgnoreCase)
     End Function
     Private Sub FileCopyToMain(ByVal tDownDesFile As String, ByVal tDownDesFile2 As String)

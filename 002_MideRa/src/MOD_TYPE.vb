@@ -30,6 +30,7 @@ Module MOD_TYPE
     Public x1stDB As String
     Public x1stID As String
     Public x1stPW As String
+    Public x1stDBPORT As String
 
     Public x1stCompanyIDout As String
     Public x1stCompanyID As String

@@ -18,7 +18,7 @@ Public Class frmLOGIN
         If e.Control = True Then
             If e.KeyCode = Keys.F12 Then
 
-                frm1stInfo_EDIT.ShowDialog()
+                frmSERVER.ShowDialog()
 
                 Call Read1stInfoXML()
                 txtSiteID.Text = x1stCompanyID
@@ -184,7 +184,7 @@ Public Class frmLOGIN
         ' shell start
 
         Dim ExportFilePath As String
-        ExportFilePath = xRunFolder & "\" & xRunPg + " " + xSiteServer & " " & xSiteDB & " " & xSiteID & " " & xSitePW & " " & xUserID & " " & xUserPW
+        ExportFilePath = IO.Path.Combine(xRunFolder, xRunPg) + " " + xSiteServer & " " & xSiteDB & " " & xSiteID & " " & xSitePW & " " & xUserID & " " & xUserPW
         oShellReturnValue = Shell(ExportFilePath, AppWinStyle.NormalFocus, False, -1)
 
 

@@ -15,8 +15,8 @@ Public Class DownloadList
     Dim svList As New Queue(Of String)
     Public Sub New()
         MyBase.New()
-        '-----임시 서버 IP ------------
-        Dim ServerIP As String = "192.168.0.11"
+        '-----서버 IP : 설정 ServerIP ------------
+        Dim ServerIP As String = My.Settings.ServerIP
 
         '-----파일 다운로드 -------------
         ' aforge

@@ -43,6 +43,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Database=JOINPIA;UID=jsa;PWD=jsa1234;")>  _
+        Public ReadOnly Property JoinServer() As String
+            Get
+                Return CType(Me("JoinServer"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
