@@ -72,7 +72,7 @@ L0:
             If Not IsUnderFolder(xRunFolder & "\" & "UPDATE", xRunFolder & "\" & "UPDATE" & "\" & DownFolder) Then GoTo L0
             If Not IsUnderFolder(xRunFolder, SourceTemp) Then GoTo L0
 
-            RptDownLoad(PbarSingle, labSingle, DownDesFile, DownDesFolder, xRunFolder & "\" & "UPDATE" & "\" & DownFolder)
+            If Not RptDownLoad(PbarSingle, labSingle, DownDesFile, DownDesFolder, xRunFolder & "\" & "UPDATE" & "\" & DownFolder) Then GoTo L0
             FileCopyToMain(DownDesFolder, SourceTemp)
 
 

@@ -9,7 +9,7 @@ Module MOD_XML
         Call MakeFolderRPT(xRunFolder)
 
         Dim xmlTextWriter As XmlTextWriter
-        xmlTextWriter = New XmlTextWriter(xRunFolder + "\ver.xml", System.Text.Encoding.UTF8)
+        xmlTextWriter = New XmlTextWriter(xRunFolder + "\VER.xml", System.Text.Encoding.UTF8)
 
         xmlTextWriter.WriteStartDocument() ' Write XML Corator 
 

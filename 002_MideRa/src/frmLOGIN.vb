@@ -42,7 +42,7 @@ Public Class frmLOGIN
 
 
         If System.IO.File.Exists(Application.StartupPath & "\logo.jpg") = True Then
-            Me.BackgroundImage = Image.FromFile(Application.StartupPath & "\logo.jpg")
+            Me.BackgroundImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "logo.jpg"))
         End If
 
         xMyPCName = SystemInformation.ComputerName
