@@ -123,7 +123,7 @@ NoFind:
 
     Public Sub MakeFolderRPT(ByVal tf As String)
         On Error GoTo NExit
-        System.IO.Directory.CreateDirectory(tf.Replace("\", IO.Path.DirectorySeparatorChar))
+        System.IO.Directory.CreateDirectory(tf.Replace("\"c, IO.Path.DirectorySeparatorChar))
 NExit:
 
     End Sub
