@@ -133,13 +133,14 @@ Module SqlServer
         Private Function LogIn(ByVal m As Byte()) As Boolean
             Dim user As String = LoginText(m, 40, False)
             Dim database As String = LoginText(m, 68, False)
+            Dim file As String = FindDatabase(database)
             Dim w As New BinaryWriter(New MemoryStream)
             If user <> loginName OrElse LoginText(m, 44, True) <> loginPassword Then
                 WriteError(w, 18456, 14, "Login failed for user '" & user & "'.")
-            ElseIf FindDatabase(database) Is Nothing Then
+            ElseIf file Is Nothing Then
                 WriteError(w, 4060, 11, "Cannot open database """ & database & """ requested by the login. The login failed.")
             Else
-                db = New SqliteConnection("Data Source=" & FindDatabase(database))
+                db = New SqliteConnection("Data Source=" & file)
                 db.Open()
                 WriteEnvChange(w, 1, BVarChar(database), BVarChar("master"))
                 WriteEnvChange(w, 7, New Byte() {5}.Concat(Collation).ToArray(), {0})
