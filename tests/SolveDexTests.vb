@@ -30,10 +30,8 @@ Public Class SolveDexTests
     Private Shared Function FilledDialog(ByVal password As String) As frmSERVER
         Dim dialog As New frmSERVER
         dialog.Show()
-        dialog.txt_SERVER.Text = "127.0.0.1"
+        ' The server, DB and ID stay as the dialog fills them: the server from the setting DBServer.
         dialog.txt_DBPORT.Text = "1433"
-        dialog.txt_DBNAME.Text = "J_ERP_"
-        dialog.txt_DBID.Text = "jsa"
         dialog.txt_DBPWD.Text = password
         Return dialog
     End Function
@@ -41,7 +39,7 @@ Public Class SolveDexTests
     <Fact>
     Public Sub S2_OkConnectsAndReturnsOk()
         Dim dialog As frmSERVER = FilledDialog("jsa1234")
-        dialog.btnOK.PerformClick()
+        Assert.Null(AnswerMessageBox(Sub() dialog.btnOK.PerformClick()))
         Assert.Equal(DialogResult.OK, dialog.DialogResult)
         Assert.True(dialog.IsDisposed)
         Assert.Equal("1433", x1stDBPORT)

@@ -43,7 +43,7 @@ Partial Class frmSERVER
         Me.txt_SERVER.Name = "txt_SERVER"
         Me.txt_SERVER.Size = New System.Drawing.Size(150, 21)
         Me.txt_SERVER.TabIndex = 5
-        Me.txt_SERVER.Text = "192.168.0.251"
+        Me.txt_SERVER.Text = My.Settings.DBServer
         Me.txt_SERVER.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label2

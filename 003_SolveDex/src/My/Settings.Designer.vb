@@ -26,6 +26,14 @@ Namespace My
                 Return CType(Me("ServerIP"),String)
             End Get
         End Property
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>  _
+        Public ReadOnly Property DBServer() As String
+            Get
+                Return CType(Me("DBServer"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
