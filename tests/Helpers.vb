@@ -4,13 +4,21 @@ Imports Xunit
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' The program side of the M3 and M4 tests: frmLOGIN's Login ends its process with End, so those tests
-' run it here, in a process of its own (mono Tests.exe), beside the 1stinfo.xml that they wrote.
+' The program side of the tests of what ends its process with End: frmLOGIN's Login (M3, M4), run here
+' beside the 1stinfo.xml that they wrote with the test user's password, and, given 001's six arguments,
+' 001's Button1 (P8).
 Module LoginDriver
-    Sub Main()
-        Dim login As New MideRa.frmLOGIN
-        login.Show()
-        login.Button1.PerformClick()
+    Sub Main(ByVal args As String())
+        If args.Length = 6 Then
+            Dim form As New 인자받아실행하기.Form1
+            form.Show()
+            form.Button1.PerformClick()
+        Else
+            Dim login As New MideRa.frmLOGIN
+            login.Show()
+            login.txtPW.Text = "123123"
+            login.Button1.PerformClick()
+        End If
     End Sub
 End Module
 
@@ -28,6 +36,15 @@ Friend Module Helpers
             Return dt
         End Using
     End Function
+
+    ' Runs LoginDriver (mono Tests.exe) with the arguments, in a process of its own and in the sites' Korean locale.
+    Friend Sub RunDriver(ByVal arguments As String)
+        Dim start As New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Tests.exe") & """ " & arguments) With {.UseShellExecute = False}
+        start.EnvironmentVariables("LANG") = "ko_KR.UTF-8"
+        Dim driver As Process = Process.Start(start)
+        If Not driver.WaitForExit(60000) Then driver.Kill()
+        Assert.Equal(0, driver.ExitCode)
+    End Sub
 
     ' Closes the message box that the work shows and gives back its caption; Nothing when none showed.
     Friend Function AnswerMessageBox(ByVal work As Action) As String

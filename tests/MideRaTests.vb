@@ -28,6 +28,21 @@ Public Class MideRaTests
         Assert.Equal("jsa1234", x1stPW)
     End Sub
 
+    <Fact>
+    Public Sub M1_1stInfoFillsTheFormAndNoPasswordIsBuiltIn()
+        UseFirstServer()
+        x1stCompanyID = "site1"
+        x1stUSERID = "user1"
+        CreateXml1stInfo(Application.StartupPath)
+        Using login As New frmLOGIN
+            login.Show()
+            Assert.Equal("site1", login.txtSiteID.Text)
+            Assert.Equal("user1", login.txtUserID.Text)
+            Assert.Equal("", login.txtPW.Text)
+        End Using
+        IO.File.Delete(Path.Combine(Application.StartupPath, "1stinfo.xml"))
+    End Sub
+
     ' Login, run by LoginDriver in a process of its own, for a site and user of the test's own whose
     ' site program is a script that writes down its arguments; gives back the site's run folder.
     Private Shared Function RunLogin(ByVal contype As String, ByVal firstServer As String, ByVal companyOut As String) As String
@@ -48,9 +63,7 @@ Public Class MideRaTests
         x1stUSERID = key
         x1stCONTYPE = contype
         CreateXml1stInfo(DriverFolder)
-        Dim driver As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(DriverFolder, "Tests.exe") & """") With {.UseShellExecute = False})
-        If Not driver.WaitForExit(60000) Then driver.Kill()
-        Assert.Equal(0, driver.ExitCode)
+        RunDriver("")
         For i As Integer = 1 To 50
             If File.Exists(Path.Combine(runFolder, "args.txt")) Then Exit For
             Threading.Thread.Sleep(100)
@@ -66,7 +79,9 @@ Public Class MideRaTests
         Assert.True(File.Exists(Path.Combine(runFolder, "1stinfo.xml")))
         Assert.True(File.Exists(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), "VelviZa_" & key & ".lnk")))
         Assert.Equal(SystemInformation.ComputerName, Sql("J_ERP_SITE", "select LoginPC from A_USER_INFO where UserID = @p0", key).Rows(0)(0))
-        Assert.Equal("LOGIN", Sql("J_ERP_SITE", "select LoginKind from A_USER_LOGIN_HISTORY where UserID = @p0", key).Rows(0)(0))
+        Dim history As DataRow = Sql("J_ERP_SITE", "select LoginKind, datetime(LoginTime) from A_USER_LOGIN_HISTORY where UserID = @p0", key).Rows(0)
+        Assert.Equal("LOGIN", history(0))
+        Assert.NotEqual(DBNull.Value, history(1))
     End Sub
 
     <Fact>
@@ -102,13 +117,17 @@ Public Class MideRaTests
     End Sub
 
     <Fact>
-    Public Sub M5_FailsOnAnEmptyListOrAFileMissingOnTheServer()
+    Public Sub M5_FailsOnAnEmptyListAFileMissingOnTheServerOrACopyThatFails()
         Dim done As Boolean = True
-        Using window As New A_ReportDownload, web As New WebServer(7790, New Dictionary(Of String, String))
+        Using window As New A_ReportDownload, web As New WebServer(7790, New Dictionary(Of String, String) From {{"/M5COPY.TX_.ZIP", "update"}})
             UseUpdateList("")
             Assert.NotNull(AnswerMessageBox(Sub() done = window.FileDownLoad()))
             Assert.False(done)
             UseUpdateList("MISSING.TX_")
+            Assert.False(window.FileDownLoad())
+            ' A folder where the copy into the run folder goes.
+            UseUpdateList("M5COPY.TX_")
+            Directory.CreateDirectory(Path.Combine(xRunFolder, "DOC", "M5COPY.TXT"))
             Assert.False(window.FileDownLoad())
         End Using
     End Sub

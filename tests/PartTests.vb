@@ -43,7 +43,7 @@ Public Class PartTests
             form.vs1.ActiveSheet.SetText(199, 2, "old")
             form.Button2.PerformClick()
             Dim names As New List(Of String)
-            For row As Integer = 0 To 199
+            For row As Integer = 0 To form.vs1.ActiveSheet.RowCount - 1
                 If form.vs1.ActiveSheet.GetText(row, 0) <> "" Then names.Add(form.vs1.ActiveSheet.GetText(row, 0))
                 If form.vs1.ActiveSheet.GetText(row, 1) = Process.GetCurrentProcess().Id.ToString() Then
                     Assert.Equal(Process.GetCurrentProcess().ProcessName, form.vs1.ActiveSheet.GetText(row, 0))
@@ -53,6 +53,30 @@ Public Class PartTests
             Assert.Equal(names.OrderBy(Function(n) n, StringComparer.CurrentCultureIgnoreCase), names)
             Assert.Equal("", form.vs1.ActiveSheet.GetText(199, 2))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub P3_ListsEveryProcessWhenThereAreMoreThanTheSheetsRows()
+        Dim sleepers As New List(Of Process)
+        For i As Integer = 1 To 201
+            sleepers.Add(Process.Start("sleep", "600"))
+        Next
+        Try
+            Using form As Form1 = LoadedForm()
+                form.Button2.PerformClick()
+                Dim ids As New List(Of String)
+                For row As Integer = 0 To form.vs1.ActiveSheet.RowCount - 1
+                    ids.Add(form.vs1.ActiveSheet.GetText(row, 1))
+                Next
+                For Each p As Process In sleepers
+                    Assert.Contains(p.Id.ToString(), ids)
+                Next
+            End Using
+        Finally
+            For Each p As Process In sleepers
+                p.Kill()
+            Next
+        End Try
     End Sub
 
     <Fact>
@@ -119,5 +143,15 @@ Public Class PartTests
         Assert.Equal(1, rows.Rows.Count)
         Assert.Equal("LogOut 정상", rows.Rows(0)("LoginKind"))
         Assert.Equal(SystemInformation.ComputerName, rows.Rows(0)("LoginPC"))
+    End Sub
+
+    <Fact>
+    Public Sub P8_Button1WritesTheLogoutRowInTheSitesLocaleBeforeItEnds()
+        UseSiteUser(SystemInformation.ComputerName)
+        RunDriver(Join({tArg1, tArg2, tArg3, tArg4, tArg5, "pw"}))
+        Dim rows As DataTable = Sql("J_ERP_SITE", "select LoginKind, datetime(LoginTime) from A_USER_LOGIN_HISTORY where UserID = @p0", tArg5)
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal("LogOut ", rows.Rows(0)(0))
+        Assert.NotEqual(DBNull.Value, rows.Rows(0)(1))
     End Sub
 End Class

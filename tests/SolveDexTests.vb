@@ -1,30 +1,69 @@
 Imports System.IO
+Imports System.Reflection
 Imports SolveDex
 Imports Xunit
 
 ' SolveDex's jobs: its program against a web server of the test's own, frmSERVER against the stand-in.
 Public Class SolveDexTests
-    <Fact>
-    Public Sub S1_DownloadsEachServedFileIntoTheInstallFolder()
+    ' Every file that DownloadList lists, by its path on the server, with its name as its text.
+    Private Shared Function EveryListedFile() As Dictionary(Of String, String)
+        Using list As New DownloadList
+            Dim urls As Queue(Of String) = CType(GetType(DownloadList).GetField("dnList", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(list), Queue(Of String))
+            Return urls.ToDictionary(Function(url) New Uri(url).AbsolutePath, Function(url) New Uri(url).Segments.Last())
+        End Using
+    End Function
+
+    ' A working folder of the test's own; the install folder C:\Ralvatro\PELVIVAN is C:/Ralvatro/PELVIVAN in it.
+    Private Shared Function NewWorkFolder() As String
         Dim work As String = Path.Combine(Path.GetTempPath(), "solvedex" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(Path.Combine(work, "C:", "Ralvatro", "PELVIVAN"))
+        Return work
+    End Function
+
+    <Fact>
+    Public Sub S1_DownloadsEachListedFileIntoTheInstallFolder()
+        Dim work As String = NewWorkFolder()
         Dim folder As String = Path.Combine(work, "C:", "Ralvatro", "PELVIVAN")
-        Directory.CreateDirectory(folder)
-        Dim served As New Dictionary(Of String, String) From {
-            {"/JOINERP/AFORGE.DLL.ZIP", "first"}, {"/JOINERP/MIDERA.EXE.ZIP", "middle"}, {"/JOINERP/TABORDER.DLL.ZIP", "last"}}
+        Dim served As Dictionary(Of String, String) = EveryListedFile()
         Using web As New WebServer(7788, served)
             Dim program As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SolveDex.exe") & """") With {
                 .UseShellExecute = False, .WorkingDirectory = work})
             Dim last As New FileInfo(Path.Combine(folder, "TABORDER.DLL"))
             For i As Integer = 1 To 600
                 last.Refresh()
-                If last.Exists AndAlso last.Length = 4 Then Exit For
+                If last.Exists AndAlso last.Length = "TABORDER.DLL.ZIP".Length Then Exit For
                 Threading.Thread.Sleep(100)
             Next
             program.Kill()
         End Using
-        Assert.Equal("first", File.ReadAllText(Path.Combine(folder, "AFORGE.DLL")))
-        Assert.Equal("middle", File.ReadAllText(Path.Combine(folder, "MIDERA.EXE")))
-        Assert.Equal("last", File.ReadAllText(Path.Combine(folder, "TABORDER.DLL")))
+        For Each name As String In served.Values
+            Assert.Equal(name, File.ReadAllText(Path.Combine(folder, Path.GetFileNameWithoutExtension(name))))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub S1_AFailedFileIsReportedAndEndsTheDownloads()
+        Dim work As String = NewWorkFolder()
+        Dim served As Dictionary(Of String, String) = EveryListedFile()
+        served.Remove("/JOINERP/AFORGE.CONTROLS.DLL.ZIP")
+        Dim caption As String
+        Dim before As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = work
+        Try
+            Using web As New WebServer(7788, served), list As New DownloadList
+                caption = AnswerMessageBox(Sub()
+                                               list.Show()
+                                               For i As Integer = 1 To 50
+                                                   Application.DoEvents()
+                                                   Threading.Thread.Sleep(100)
+                                               Next
+                                           End Sub)
+            End Using
+        Finally
+            Environment.CurrentDirectory = before
+        End Try
+        Assert.Equal("Download error", caption)
+        Assert.False(File.Exists(Path.Combine(work, "C:", "Ralvatro", "PELVIVAN", "AFORGE.DLL")))
     End Sub
 
     Private Shared Function FilledDialog(ByVal password As String) As frmSERVER

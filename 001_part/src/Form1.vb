@@ -2,7 +2,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Every close of the form writes one logout history row, including the closes started by the
-    ''' timer and Button5.
+    ''' timer, Button1 and Button5.
     ''' </summary>
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
@@ -33,6 +33,7 @@ Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
+        Me.Close()
         End
 
     End Sub
@@ -41,9 +42,9 @@ Public Class Form1
         Dim iline As Long = 0
         Dim P As System.Diagnostics.Process
 
-        ' Clears all 200 rows of the sheet so that names from an earlier, longer listing do not
+        ' Clears every row of the sheet so that names from an earlier, longer listing do not
         ' remain.
-        For iline = 0 To 199
+        For iline = 0 To vs1.ActiveSheet.RowCount - 1
             vs1.ActiveSheet.SetText(iline, 0, "")
             vs1.ActiveSheet.SetText(iline, 1, "")
             vs1.ActiveSheet.SetText(iline, 2, "")
@@ -52,6 +53,7 @@ Public Class Form1
         Next
 
         Dim pc() As Process = System.Diagnostics.Process.GetProcesses
+        If pc.Length > vs1.ActiveSheet.RowCount Then vs1.ActiveSheet.RowCount = pc.Length
 
         iline = 0
 

@@ -60,6 +60,7 @@ Module MOD_Double_Check
 
         Exit Function
 Err_:
+        cnn.Close()
 
     End Function
 
@@ -107,8 +108,8 @@ Err_:
         ' Before the first check, xDoubleLoginString is Nothing, so LoginKind is just "LogOut ".
         cm.Parameters.AddWithValue("@LoginKind", "LogOut " & xDoubleLoginString)
         cm.Parameters.AddWithValue("@LoginPC", SystemInformation.ComputerName.ToString)
-        ' LoginTime is sent as text, so its format follows the current culture.
-        cm.Parameters.AddWithValue("@LoginTime", CStr(Now))
+        ' LoginTime is sent as text in the sortable form, which reads the same in every culture.
+        cm.Parameters.AddWithValue("@LoginTime", Now.ToString("s"))
         cm.ExecuteNonQuery()
 
         ' 로그오프 임시 입력시
@@ -116,6 +117,7 @@ Err_:
         If cnn.State = ConnectionState.Open Then cnn.Close()
 
 Err_:
+        cnn.Close()
         cm = Nothing
         cnn = Nothing
 

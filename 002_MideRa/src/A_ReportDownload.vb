@@ -73,7 +73,7 @@ L0:
             If Not IsUnderFolder(xRunFolder, SourceTemp) Then GoTo L0
 
             If Not RptDownLoad(PbarSingle, labSingle, DownDesFile, DownDesFolder, xRunFolder & "\" & "UPDATE" & "\" & DownFolder) Then GoTo L0
-            FileCopyToMain(DownDesFolder, SourceTemp)
+            If Not FileCopyToMain(DownDesFolder, SourceTemp) Then GoTo L0
 
 
             System.Windows.Forms.Application.DoEvents()
@@ -92,10 +92,11 @@ L0:
         Dim tFull As String = System.IO.Path.GetFullPath(tPath.Replace("\"c, tSep)).TrimEnd(tSep) & tSep
         Return tFull.StartsWith(tRoot, StringComparison.OrdinalIgnoreCase)
     End Function
-    Private Sub FileCopyToMain(ByVal tDownDesFile As String, ByVal tDownDesFile2 As String)
+    Private Function FileCopyToMain(ByVal tDownDesFile As String, ByVal tDownDesFile2 As String) As Boolean
         On Error GoTo L0
         My.Computer.FileSystem.CopyFile(tDownDesFile, tDownDesFile2, True)
+        FileCopyToMain = True
 L0:
-    End Sub
+    End Function
  
 End Class

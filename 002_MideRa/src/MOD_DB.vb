@@ -51,6 +51,6 @@ Module MOD_DB
     End Function
 
     Private Function ConnectString(ByVal tServer As String, ByVal tDB As String, ByVal tID As String, ByVal tPW As String) As String
-        Return "Server=" & tServer & ";Database=" & tDB & ";UID=" & tID & ";PWD=" & tPW & ";"
+        Return (New SqlConnectionStringBuilder With {.DataSource = tServer, .InitialCatalog = tDB, .UserID = tID, .Password = tPW}).ConnectionString
     End Function
 End Module

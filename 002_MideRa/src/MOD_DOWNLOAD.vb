@@ -118,6 +118,9 @@ Module MOD_DOWNLOAD
         RptDownLoad = True
         Exit Function
 NoFind:
+        If fs IsNot Nothing Then fs.Close()
+        If responseStream IsNot Nothing Then responseStream.Close()
+        If hWResp IsNot Nothing Then hWResp.Close()
 
     End Function
 

@@ -98,7 +98,6 @@ Partial Class frmLOGIN
         '
         'txtSiteID
         '
-        Me.txtSiteID.EditValue = "ralvatroTrdTest"
         Me.txtSiteID.EnterMoveNextControl = True
         Me.txtSiteID.Location = New System.Drawing.Point(547, 131)
         Me.txtSiteID.Name = "txtSiteID"
@@ -107,7 +106,6 @@ Partial Class frmLOGIN
         '
         'txtUserID
         '
-        Me.txtUserID.EditValue = "1234"
         Me.txtUserID.EnterMoveNextControl = True
         Me.txtUserID.Location = New System.Drawing.Point(547, 186)
         Me.txtUserID.Name = "txtUserID"
@@ -116,7 +114,6 @@ Partial Class frmLOGIN
         '
         'txtPW
         '
-        Me.txtPW.EditValue = "123123"
         Me.txtPW.Location = New System.Drawing.Point(547, 217)
         Me.txtPW.Name = "txtPW"
         Me.txtPW.Properties.PasswordChar = Global.Microsoft.VisualBasic.ChrW(9679)

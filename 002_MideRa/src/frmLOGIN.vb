@@ -122,7 +122,7 @@ Public Class frmLOGIN
         x1stCONTYPE = ComboBox1.Text
 
         If x1stCONTYPE = "외부연결" Then
-            x1stServerOLD = x1stServer
+            If x1stServerOLD = "" Then x1stServerOLD = x1stServer
 
             DT00 = CustomSelectQueryJoinServer("select * from CompanyInfo where cid = '" & x1stCompanyIDout & "' ")
             If DT00.Rows.Count = 0 Then
@@ -184,7 +184,7 @@ Public Class frmLOGIN
         ' shell start
 
         Dim ExportFilePath As String
-        ExportFilePath = IO.Path.Combine(xRunFolder, xRunPg) + " " + xSiteServer & " " & xSiteDB & " " & xSiteID & " " & xSitePW & " " & xUserID & " " & xUserPW
+        ExportFilePath = """" & IO.Path.Combine(xRunFolder, xRunPg) & """ """ & Join({xSiteServer, xSiteDB, xSiteID, xSitePW, xUserID, xUserPW}, """ """) & """"
         oShellReturnValue = Shell(ExportFilePath, AppWinStyle.NormalFocus, False, -1)
 
 
@@ -198,7 +198,7 @@ Public Class frmLOGIN
         SQL = SQL & " '" & Replace(xUserID, "'", "''") & "'  ,  "
         SQL = SQL & " 'LOGIN'  ,  "
         SQL = SQL & " '" & xMyPCName & "'  ,  "
-        SQL = SQL & " '" & Now & "'  )  "
+        SQL = SQL & " '" & Now.ToString("s") & "'  )  "
 
         CustomNonQuery2(SQL)
 

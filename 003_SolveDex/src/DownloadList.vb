@@ -186,6 +186,9 @@ Public Class DownloadList
     ' 파일 다운로드 완료된후 처리
     Private Sub fileDownloadCompleted(ByVal sender As Object, ByVal e As AsyncCompletedEventArgs)
         nowDownloading = False
+        DirectCast(sender, WebClient).Dispose()
+        ' A failed file is reported and ends the downloads, so no broken install passes for complete.
+        If e.Error IsNot Nothing Then MsgBox("파일 다운로드가 실패했습니다." & vbCrLf & e.Error.Message, MsgBoxStyle.Critical, "Download error") : Exit Sub
         DownloadFiles()
     End Sub
 

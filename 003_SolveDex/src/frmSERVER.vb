@@ -12,12 +12,15 @@ Public Class frmSERVER
 
         ''SQLSERVER CONNECT CHECK
 
-        sSql = "Server=" & x1stServer & "," & x1stDBPORT & ";"
-        sSql = sSql & "Database=" & x1stDB & ";"
-        sSql = sSql & "UID=" & x1stID & ";"
-        sSql = sSql & "PWD=" & x1stPW & ";"
+        ' The builder quotes each value, so a ; or = in one stays inside it.
+        Dim csb As New SqlClient.SqlConnectionStringBuilder
+        csb.DataSource = x1stServer & "," & x1stDBPORT
+        csb.InitialCatalog = x1stDB
+        csb.UserID = x1stID
+        csb.Password = x1stPW
         ' Open gives up after about two seconds.
-        sSql = sSql & "Connection Timeout=2"
+        csb.ConnectTimeout = 2
+        sSql = csb.ConnectionString
 
         Try
             cDbConn = New SqlClient.SqlConnection(sSql)
