@@ -1,13 +1,12 @@
 Imports System.ComponentModel
 Imports System.Net
-Imports System.Security.Permissions
 
 Public Class DownloadList
-    Private Delegate Sub CSafeSetText(ByVal [text] As [String])
+    Private Delegate Sub CSafeSetText(ByVal text As String)
     Dim csst As CSafeSetText
-    Private Delegate Sub CSafeSetMaximum(ByVal value As [Integer])
+    Private Delegate Sub CSafeSetMaximum(ByVal value As Integer)
     Dim cssm As CSafeSetMaximum
-    Private Delegate Sub CSafeSetValue(ByVal value As [Integer])
+    Private Delegate Sub CSafeSetValue(ByVal value As Integer)
     Dim cssv As CSafeSetValue
     Dim setBaseSize As Boolean
     Dim nowDownloading As Boolean
@@ -192,28 +191,28 @@ Public Class DownloadList
         DownloadFiles()
     End Sub
 
-    '#region GUI에 정보 
-    Private Sub CrossSafeSetMaximumMethod(ByVal value As [Integer])
+    #Region "GUI에 정보"
+    Private Sub CrossSafeSetMaximumMethod(ByVal value As Integer)
         If (Me.prgDownload.InvokeRequired) Then
             Me.prgDownload.Invoke(cssm, New Object() {value})
         Else
             Me.prgDownload.Maximum = value
         End If
     End Sub
-    Private Sub CrossSafeSetValueMethod(ByVal value As [Integer])
+    Private Sub CrossSafeSetValueMethod(ByVal value As Integer)
         If (Me.prgDownload.InvokeRequired) Then
             Me.prgDownload.Invoke(cssv, New Object() {value})
         Else
             Me.prgDownload.Value = value
         End If
     End Sub
-    Private Sub CrossSafeSetTextMethod(ByVal [text] As [String])
+    Private Sub CrossSafeSetTextMethod(ByVal text As String)
         If (Me.InvokeRequired) Then
             Me.Invoke(csst, New Object() {text})
         Else
             Me.Text = text
         End If
     End Sub
-    '#endregion
+    #End Region
 
 End Class

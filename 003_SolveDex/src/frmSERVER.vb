@@ -6,9 +6,7 @@ Public Class frmSERVER
         x1stDBPORT = Me.txt_DBPORT.Text
         x1stID = Me.txt_DBID.Text
         x1stPW = Me.txt_DBPWD.Text
-        Dim sSql As String = ""
         Dim cDbConn As SqlClient.SqlConnection
-        Dim ex As Exception
 
         ''SQLSERVER CONNECT CHECK
 
@@ -20,17 +18,16 @@ Public Class frmSERVER
         csb.Password = x1stPW
         ' Open gives up after about two seconds.
         csb.ConnectTimeout = 2
-        sSql = csb.ConnectionString
 
         Try
-            cDbConn = New SqlClient.SqlConnection(sSql)
+            cDbConn = New SqlClient.SqlConnection(csb.ConnectionString)
             cDbConn.Open()
             cDbConn.Close()
             ' The caller's ShowDialog returns OK only after Open succeeds.
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
             Me.Dispose()
-        Catch ex
+        Catch ex As Exception
             MessageBox.Show("서버 수동 연결이 실패했습니다. 가나다소프트로 연락 부탁드립니다.")
         End Try
 
