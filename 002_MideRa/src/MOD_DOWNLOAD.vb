@@ -26,10 +26,10 @@ Module MOD_DOWNLOAD
             fs = New IO.FileStream(tDES_FILENAME, IO.FileMode.Create)
 
             While True
-                readBytes = responseStream.Read(bytes, 0, BUFFERSIZE)
+                readBytes = responseStream.Read(bytes, OFFSET, BUFFERSIZE)
 
                 If (readBytes > 0) And (g_IsStopDownload = False) Then
-                    fs.Write(bytes, 0, readBytes)
+                    fs.Write(bytes, OFFSET, readBytes)
 
                     totBytes = totBytes + readBytes
 
@@ -72,13 +72,12 @@ Module MOD_DOWNLOAD
         Dim tfileLength As Long = 0
 
         On Error GoTo NoFind
-        Dim ttt As String = tDesFolder
-        Call MakeFolderRPT(ttt)
+        Call MakeFolderRPT(tDesFolder)
 
         Dim hWReq As System.Net.WebRequest = System.Net.WebRequest.Create(tORI_URL)
         Dim hWResp As System.Net.WebResponse = hWReq.GetResponse
 
-        tfileLength = CLng(hWResp.ContentLength)
+        tfileLength = hWResp.ContentLength
         responseStream = hWResp.GetResponseStream
 
         Call DeleteFileDES(tDES_FILENAME)
@@ -86,13 +85,13 @@ Module MOD_DOWNLOAD
 
 
         While True
-            readBytes = responseStream.Read(bytes, 0, BUFFERSIZE)
+            readBytes = responseStream.Read(bytes, OFFSET, BUFFERSIZE)
 
             '=============================
             '' 다운로드 시작
             '=============================
             If (readBytes > 0) And (g_IsStopDownload = False) Then
-                fs.Write(bytes, 0, readBytes)
+                fs.Write(bytes, OFFSET, readBytes)
 
                 totBytes = totBytes + readBytes
 

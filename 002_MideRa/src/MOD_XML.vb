@@ -100,8 +100,7 @@ Module MOD_XML
 
             XMLos = Xdoc.GetElementsByTagName("APPINFO")
 
-            oldPgVer = CStr(XMLos(0)("PGVER").InnerText.ToString)
-            oldPgVer = oldPgVer
+            oldPgVer = XMLos(0)("PGVER").InnerText
 
         Else
             oldPgVer = ""
@@ -121,36 +120,35 @@ Module MOD_XML
         Xdoc.XmlResolver = Nothing
 
         ' 1st xml file load             
-        Dim tttt = Application.StartupPath
         If IO.File.Exists(Application.StartupPath + "\1stinfo.xml") Then
             Xdoc.Load(Application.StartupPath + "\1stinfo.xml")
 
             XMLos = Xdoc.GetElementsByTagName("APPINFO")       ' Appinfo field 
 
             ' 처음 서버   
-            x1stServerOLD = CStr(XMLos(0)("FIRSTSERVER").InnerText.ToString)
-            x1stServer = CStr(XMLos(0)("FIRSTSERVER").InnerText.ToString)
+            x1stServerOLD = XMLos(0)("FIRSTSERVER").InnerText
+            x1stServer = XMLos(0)("FIRSTSERVER").InnerText
 
             ' 처음 DB   
-            x1stDB = CStr(XMLos(0)("FIRSTDB").InnerText.ToString)
+            x1stDB = XMLos(0)("FIRSTDB").InnerText
 
             ' 처음 ID     
-            x1stID = MakeDEC(CStr(XMLos(0)("FIRSTID").InnerText.ToString))
+            x1stID = MakeDEC(XMLos(0)("FIRSTID").InnerText)
 
             ' 처음 PW     
-            x1stPW = MakeDEC(CStr(XMLos(0)("FIRSTPW").InnerText.ToString))
+            x1stPW = MakeDEC(XMLos(0)("FIRSTPW").InnerText)
 
             ' 처음 companyidout    
-            x1stCompanyIDout = CStr(XMLos(0)("COMPANYIDOUT").InnerText.ToString)
+            x1stCompanyIDout = XMLos(0)("COMPANYIDOUT").InnerText
 
             ' 처음 companyid     
-            x1stCompanyID = CStr(XMLos(0)("COMPANYID").InnerText.ToString)
+            x1stCompanyID = XMLos(0)("COMPANYID").InnerText
 
             ' 처음 USERID      
-            x1stUSERID = CStr(XMLos(0)("USERID").InnerText.ToString)
+            x1stUSERID = XMLos(0)("USERID").InnerText
 
             ' 처음 contype     
-            x1stCONTYPE = CStr(XMLos(0)("CONTYPE").InnerText.ToString)
+            x1stCONTYPE = XMLos(0)("CONTYPE").InnerText
 
         Else
             MsgBox("시스템정보가 없습니다. (종료합니다. 관리자에게 문의하세요!)", , "JoinERROR")
