@@ -35,53 +35,53 @@ L0:
     Public Function FileDownLoad() As Boolean
         On Error GoTo L0
         Dim DownUrl As String, DownFolder As String, DownFileName As String, DownExtFr As String, DownExtTo As String, UpFolder As String
+        Dim DownFileUrl As String
         Dim DownDesFile As String
-        Dim DownDesFolder As String
-        Dim SourceTemp As String
+        Dim MainFile As String
 
-        Dim a1 As Short
+        Dim iRow As Short
 
         DT00 = CustomSelectQuery("select * from A_1st_UpdateList ")
         If DT00.Rows.Count = 0 Then MsgBox("해당 코드가 없습니다. 등록후 사용하세요. ", , "DradaRa Login") : DT00.Dispose() : DT00 = Nothing : Exit Function
 
-        Dim a3 As Short = DT00.Rows.Count - 1
-        Dim FilePersent As Short
+        Dim lastRow As Short = DT00.Rows.Count - 1
+        Dim FilePercent As Short
         MakeFolderRPT(xRunFolder & "\" & "UPDATE")
-        For a1 = 0 To a3
-            DownFileName = UCase(DT00.Rows(a1).Item("UPFILENAME").ToString()) 'zip 파일
-            DownExtFr = UCase(DT00.Rows(a1).Item("extfrom").ToString())
-            DownExtTo = UCase(DT00.Rows(a1).Item("extto").ToString())
-            DownUrl = UCase(DT00.Rows(a1).Item("downurl").ToString())
-            UpFolder = UCase(DT00.Rows(a1).Item("upfolder").ToString())  '서버의 폴더
-            DownFolder = UCase(DT00.Rows(a1).Item("downfolder").ToString()) '다운로드 받을 폴더
+        For iRow = 0 To lastRow
+            DownFileName = UCase(DT00.Rows(iRow).Item("UPFILENAME").ToString()) 'zip 파일
+            DownExtFr = UCase(DT00.Rows(iRow).Item("extfrom").ToString())
+            DownExtTo = UCase(DT00.Rows(iRow).Item("extto").ToString())
+            DownUrl = UCase(DT00.Rows(iRow).Item("downurl").ToString())
+            UpFolder = UCase(DT00.Rows(iRow).Item("upfolder").ToString())  '서버의 폴더
+            DownFolder = UCase(DT00.Rows(iRow).Item("downfolder").ToString()) '다운로드 받을 폴더
 
             If Trim(UpFolder) = "" Then
-                DownDesFile = DownUrl & "/" & DownFileName & ".ZIP" '웹경로 파일명 
+                DownFileUrl = DownUrl & "/" & DownFileName & ".ZIP" '웹경로 파일명 
             Else
-                DownDesFile = DownUrl & "/" & UpFolder & "/" & DownFileName & ".ZIP" '웹경로 파일명 
+                DownFileUrl = DownUrl & "/" & UpFolder & "/" & DownFileName & ".ZIP" '웹경로 파일명 
             End If
             If Trim(DownFolder) = "" Then
-                DownDesFolder = xRunFolder & "\" & "UPDATE" & "\" & DownFileName.Replace(DownExtFr, DownExtTo)
-                SourceTemp = xRunFolder & "\" & DownFileName.Replace(DownExtFr, DownExtTo)
+                DownDesFile = xRunFolder & "\" & "UPDATE" & "\" & DownFileName.Replace(DownExtFr, DownExtTo)
+                MainFile = xRunFolder & "\" & DownFileName.Replace(DownExtFr, DownExtTo)
             Else
-                DownDesFolder = xRunFolder & "\" & "UPDATE" & "\" & DownFolder & "\" & DownFileName.Replace(DownExtFr, DownExtTo)
-                SourceTemp = xRunFolder & "\" & DownFolder & "\" & DownFileName.Replace(DownExtFr, DownExtTo)
+                DownDesFile = xRunFolder & "\" & "UPDATE" & "\" & DownFolder & "\" & DownFileName.Replace(DownExtFr, DownExtTo)
+                MainFile = xRunFolder & "\" & DownFolder & "\" & DownFileName.Replace(DownExtFr, DownExtTo)
             End If
         
-            If Not IsUnderFolder(xRunFolder & "\" & "UPDATE", DownDesFolder) Then GoTo L0
+            If Not IsUnderFolder(xRunFolder & "\" & "UPDATE", DownDesFile) Then GoTo L0
             If Not IsUnderFolder(xRunFolder & "\" & "UPDATE", xRunFolder & "\" & "UPDATE" & "\" & DownFolder) Then GoTo L0
-            If Not IsUnderFolder(xRunFolder, SourceTemp) Then GoTo L0
+            If Not IsUnderFolder(xRunFolder, MainFile) Then GoTo L0
 
-            If Not RptDownLoad(PbarSingle, labSingle, DownDesFile, DownDesFolder, xRunFolder & "\" & "UPDATE" & "\" & DownFolder) Then GoTo L0
-            If Not FileCopyToMain(DownDesFolder, SourceTemp) Then GoTo L0
+            If Not RptDownLoad(PbarSingle, labSingle, DownFileUrl, DownDesFile, xRunFolder & "\" & "UPDATE" & "\" & DownFolder) Then GoTo L0
+            If Not FileCopyToMain(DownDesFile, MainFile) Then GoTo L0
 
 
             System.Windows.Forms.Application.DoEvents()
-            FilePersent = ((((a1 + 1) / (a3 + 1)) * 100))
-            labTOTAL.Text = "파일점검 전체 진행율 : " & a1 + 1 & "/" & a3 + 1 & " ( " & FilePersent & "% )"
-            PbarTOTAL.Text = FilePersent
+            FilePercent = ((((iRow + 1) / (lastRow + 1)) * 100))
+            labTOTAL.Text = "파일점검 전체 진행율 : " & iRow + 1 & "/" & lastRow + 1 & " ( " & FilePercent & "% )"
+            PbarTOTAL.Text = FilePercent
             Threading.Thread.Sleep(200)
-        Next a1
+        Next iRow
         FileDownLoad = True
         Exit Function
 L0:
@@ -92,9 +92,9 @@ L0:
         Dim tFull As String = System.IO.Path.GetFullPath(tPath.Replace("\"c, tSep)).TrimEnd(tSep) & tSep
         Return tFull.StartsWith(tRoot, StringComparison.OrdinalIgnoreCase)
     End Function
-    Private Function FileCopyToMain(ByVal tDownDesFile As String, ByVal tDownDesFile2 As String) As Boolean
+    Private Function FileCopyToMain(ByVal tDownDesFile As String, ByVal tMainFile As String) As Boolean
         On Error GoTo L0
-        My.Computer.FileSystem.CopyFile(tDownDesFile, tDownDesFile2, True)
+        My.Computer.FileSystem.CopyFile(tDownDesFile, tMainFile, True)
         FileCopyToMain = True
 L0:
     End Function

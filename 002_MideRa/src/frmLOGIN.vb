@@ -36,7 +36,7 @@ Public Class frmLOGIN
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmLOGIN_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' XML file 에서 id를 read하여 form 에 표시
 
@@ -56,9 +56,9 @@ Public Class frmLOGIN
     Private Function Readinfo() As Boolean
 
 
-        xUserSite = txtSiteID.Text.ToString
-        xUserID = txtUserID.Text.ToString
-        xUserPW = txtPW.Text.ToString
+        xUserSite = txtSiteID.Text
+        xUserID = txtUserID.Text
+        xUserPW = txtPW.Text
 
         DT00 = CustomSelectQuery("select * from a_1st_info where siteid = '" & Replace(xUserSite, "'", "''") & "' ")
 
@@ -183,9 +183,9 @@ Public Class frmLOGIN
         Call Delay(0.2)
         ' shell start
 
-        Dim ExportFilePath As String
-        ExportFilePath = """" & IO.Path.Combine(xRunFolder, xRunPg) & """ """ & Join({xSiteServer, xSiteDB, xSiteID, xSitePW, xUserID, xUserPW}, """ """) & """"
-        oShellReturnValue = Shell(ExportFilePath, AppWinStyle.NormalFocus, False, -1)
+        Dim ShellCommand As String
+        ShellCommand = """" & IO.Path.Combine(xRunFolder, xRunPg) & """ """ & Join({xSiteServer, xSiteDB, xSiteID, xSitePW, xUserID, xUserPW}, """ """) & """"
+        oShellReturnValue = Shell(ShellCommand, AppWinStyle.NormalFocus, False, -1)
 
 
         Call Delay(0.2)
