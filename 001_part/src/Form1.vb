@@ -58,7 +58,7 @@ Public Class Form1
         iline = 0
 
         For Each P In pc
-            vs1.ActiveSheet.SetText(iline, 0, P.ProcessName.ToString)
+            vs1.ActiveSheet.SetText(iline, 0, P.ProcessName)
             vs1.ActiveSheet.SetText(iline, 1, P.Id.ToString)
             iline = iline + 1
 
@@ -70,9 +70,7 @@ Public Class Form1
     Private Sub vs1_CellClick(ByVal sender As System.Object, ByVal e As FarPoint.Win.Spread.CellClickEventArgs) Handles vs1.CellClick
 
         ' Column 0 holds the process name, and the buttons act on every process with that name.
-        Dim str As String = vs1.ActiveSheet.GetText(e.Row, 0).ToString()
-
-        labProcess.Text = str
+        labProcess.Text = vs1.ActiveSheet.GetText(e.Row, 0)
 
     End Sub
 

@@ -69,9 +69,6 @@ Err_:
         ' Any error jumps to Err_ and skips the insert; the function returns False on every path.
         On Error GoTo Err_
 
-        Dim dt As DataTable
-        dt = New DataTable("CostomSelectQuery")
-
         Dim cnn As New SqlConnection
         Dim cm As New SqlCommand
 
@@ -107,7 +104,7 @@ Err_:
         cm.Parameters.AddWithValue("@UserID", If(tArg5, ""))
         ' Before the first check, xDoubleLoginString is Nothing, so LoginKind is just "LogOut ".
         cm.Parameters.AddWithValue("@LoginKind", "LogOut " & xDoubleLoginString)
-        cm.Parameters.AddWithValue("@LoginPC", SystemInformation.ComputerName.ToString)
+        cm.Parameters.AddWithValue("@LoginPC", SystemInformation.ComputerName)
         ' LoginTime is sent as text in the sortable form, which reads the same in every culture.
         cm.Parameters.AddWithValue("@LoginTime", Now.ToString("s"))
         cm.ExecuteNonQuery()
